@@ -132,7 +132,7 @@ Public Class StartF
             REDB.Visible = True
             REDVersion = laslokal2("REDVersion.cfg")    ''' Läser lokalDotNet 
             If REDVersion < senasteRED Then
-                rfn = ("ftp://ftp.menyserver.example/downloads/DradariaREDnet.exe")
+                rfn = ("ftp://" & ConfigurationManager.AppSettings("UpdateServer") & "/downloads/DradariaREDnet.exe")
                 lfn = (sokvag & "\DradariaREDnet.exe")
                 Dim reqFTP As FtpWebRequest
                 reqFTP = CType(FtpWebRequest.Create(rfn), FtpWebRequest)
@@ -175,7 +175,7 @@ Public Class StartF
             buttonposit = buttonposit + 52
             MEDVersion = laslokal2("MEDVersion.cfg")
             If MEDVersion < senasteMED Then
-                rfn = ("ftp://ftp.menyserver.example/downloads/VMedlemsreg.exe")
+                rfn = ("ftp://" & ConfigurationManager.AppSettings("UpdateServer") & "/downloads/VMedlemsreg.exe")
                 lfn = (sokvag & "\VMedlemsreg.exe")
                 Dim reqFTP As FtpWebRequest
                 reqFTP = CType(FtpWebRequest.Create(rfn), FtpWebRequest)
@@ -218,7 +218,7 @@ Public Class StartF
             buttonposit = buttonposit + 52
             RECEPTRESEARCHVersion = laslokal2("VRECEPTRESEARCHVersion.cfg")
             If RECEPTRESEARCHVersion < senasteRECEPTRESEARCH Then
-                rfn = ("ftp://ftp.menyserver.example/downloads/VReceptResearch.exe")
+                rfn = ("ftp://" & ConfigurationManager.AppSettings("UpdateServer") & "/downloads/VReceptResearch.exe")
                 lfn = (sokvag & "\VReceptResearch.exe")
                 Dim reqFTP As FtpWebRequest
                 reqFTP = CType(FtpWebRequest.Create(rfn), FtpWebRequest)
@@ -262,7 +262,7 @@ Public Class StartF
             OLFVersion = laslokal2("OLFVersion.cfg")
             If OLFVersion < senasteOLF Then
 
-                rfn = ("ftp://ftp.menyserver.example/downloads/DradariaOLFnet.exe")
+                rfn = ("ftp://" & ConfigurationManager.AppSettings("UpdateServer") & "/downloads/DradariaOLFnet.exe")
                 lfn = (sokvag & "\DradariaOLFnet.exe")
                 Dim reqFTP As FtpWebRequest
                 reqFTP = CType(FtpWebRequest.Create(rfn), FtpWebRequest)
@@ -304,7 +304,7 @@ Public Class StartF
             buttonposit = buttonposit + 52
             LONVersion = laslokal2("LONVersion.cfg")
             If LONVersion < senasteLON Then
-                rfn = ("ftp://ftp.menyserver.example/downloads/DradariaLONnet.exe")
+                rfn = ("ftp://" & ConfigurationManager.AppSettings("UpdateServer") & "/downloads/DradariaLONnet.exe")
                 lfn = (sokvag & "\DradariaLONnet.exe")
                 Dim reqFTP As FtpWebRequest
                 reqFTP = CType(FtpWebRequest.Create(rfn), FtpWebRequest)
@@ -348,7 +348,7 @@ Public Class StartF
             RECEPTB.Visible = True
             RECEPTVersion = laslokal2("RECEPTVersion.cfg")
             If RECEPTVersion < senasteRECEPT Then
-                rfn = ("ftp://ftp.menyserver.example/downloads/DradariaRECEPTnet.exe")
+                rfn = ("ftp://" & ConfigurationManager.AppSettings("UpdateServer") & "/downloads/DradariaRECEPTnet.exe")
                 lfn = (sokvag & "\DradariaRECEPTnet.exe")
                 Dim reqFTP As FtpWebRequest
                 reqFTP = CType(FtpWebRequest.Create(rfn), FtpWebRequest)
@@ -434,7 +434,7 @@ Public Class StartF
 
         strSQL = strSQL & " Programnamn = ?"
         Dim conString As String
-        conString = ("Provider=SQLOLEDB;Data Source=sql.menyserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=SiteInfo;User ID=Menu;Password=" & sqllosen & ";")
+        conString = ("Provider=SQLOLEDB;Data Source=" & ConfigurationManager.AppSettings("DatabaseServer") & ";Network Library=DBMSSOCN;Initial Catalog=SiteInfo;User ID=Menu;Password=" & sqllosen & ";")
         Dim conn As New OleDbConnection(conString)
         '----------------SET UP COMMAND--------------------------------------------------
         Dim cmd As New OleDbCommand(strSQL, conn)
