@@ -43,7 +43,6 @@ Namespace System.Data.OleDb
         End Sub
 
         Public Function ExecuteReader() As OleDbDataReader
-            command.Parameters.Clear()
             For Each value As Object In Parameters.Values
                 command.Parameters.Add(New NpgsqlParameter With {.Value = value})
             Next
