@@ -31,8 +31,8 @@ mkdir -p "$stubs/ftp/downloads"
 for name in DradariaOLFnet DradariaREDnet DradariaLONnet DradariaRECEPTnet VReceptResearch VMedlemsreg; do
   cp "$stubs/SuiteProgram/bin/out/SuiteProgram.exe" "$stubs/ftp/downloads/$name.exe"
 done
-if ! (exec 3<>/dev/tcp/127.0.0.1/2121) 2>/dev/null; then
-  setsid /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u ftpmeny -P '<FTP_PASSWORD>' -d "$stubs/ftp" \
-    >"$stubs/ftp.log" 2>&1 < /dev/null &
-  for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/2121) 2>/dev/null && break; sleep 0.2; done
-fi
+# Started anew, so that it serves this checkout's folder.
+pkill -f 'pyftpdlib -i 127.0.0.1 -p 2121' && sleep 1
+setsid /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u ftpmeny -P '<FTP_PASSWORD>' -d "$stubs/ftp" \
+  >"$stubs/ftp.log" 2>&1 < /dev/null &
+for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/2121) 2>/dev/null && break; sleep 0.2; done
