@@ -41,19 +41,15 @@ Public Class StartFTests
         Return form
     End Function
 
-    Private Shared Function Control(form As StartF, name As String) As Control
-        Return form.Controls(name)
-    End Function
-
     <Fact>
     Sub OpeningShowsTheListedProgramsTopDownAndSizesTheWindow()
         Dim form = Open({"MED", "OLF", "LON"})
-        Assert.Equal({True, False, True, False, False, True}, programs.Select(Function(b) Control(form, b).Visible))
-        Assert.Equal({68, 120, 172}, {"OLFB", "LonB", "MEDLEMSB"}.Select(Function(b) Control(form, b).Top))
-        Assert.Equal(New Point(190, 224), Control(form, "PictureBox1").Location)
-        Assert.Equal(New Point(230, 314), Control(form, "Button1").Location)
-        Assert.Equal(sokvag, Control(form, "LocationL").Text)
-        Assert.Equal("Menyversion:  20180109a", Control(form, "VersionL").Text)
+        Assert.Equal({True, False, True, False, False, True}, programs.Select(Function(b) form.Controls(b).Visible))
+        Assert.Equal({68, 120, 172}, {"OLFB", "LonB", "MEDLEMSB"}.Select(Function(b) form.Controls(b).Top))
+        Assert.Equal(New Point(190, 224), form.Controls("PictureBox1").Location)
+        Assert.Equal(New Point(230, 314), form.Controls("Button1").Location)
+        Assert.Equal(sokvag, form.Controls("LocationL").Text)
+        Assert.Equal("Menyversion:  20180109a", form.Controls("VersionL").Text)
         Assert.Equal(New Size(546, 474), form.Size)
         form.Close()
     End Sub
@@ -61,8 +57,8 @@ Public Class StartFTests
     <Fact>
     Sub OpeningWithoutMenuFileShowsNoProgram()
         Dim form = Open(Nothing)
-        Assert.All(programs, Sub(b) Assert.False(Control(form, b).Visible))
-        Assert.Equal(New Point(190, 68), Control(form, "PictureBox1").Location)
+        Assert.All(programs, Sub(b) Assert.False(form.Controls(b).Visible))
+        Assert.Equal(New Point(190, 68), form.Controls("PictureBox1").Location)
         form.Close()
     End Sub
 
@@ -96,7 +92,7 @@ Public Class StartFTests
         File.WriteAllText(program, "#!/bin/sh" & vbLf & "touch ""$0.started""" & vbLf)
         Process.Start("chmod", "+x " & program).WaitForExit()
         Dim form = Open({"OLF"})
-        CType(Control(form, "OLFB"), Button).PerformClick()
+        CType(form.Controls("OLFB"), Button).PerformClick()
         Assert.True(form.IsDisposed)
         Dim waited = Stopwatch.StartNew()
         Do Until File.Exists(program & ".started") OrElse waited.ElapsedMilliseconds > 10000
@@ -108,7 +104,7 @@ Public Class StartFTests
     <Fact>
     Sub AvslutaClosesTheMenu()
         Dim form = Open(Nothing)
-        CType(Control(form, "Button1"), Button).PerformClick()
+        CType(form.Controls("Button1"), Button).PerformClick()
         Assert.True(form.IsDisposed)
     End Sub
 End Class
