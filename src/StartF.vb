@@ -144,24 +144,29 @@ Public Class StartF
 
                 reqFTP.UseBinary = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
-                Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
-                    Using responseStream As IO.Stream = response.GetResponseStream()
-                        Using fs As New FileStream(lfn, System.IO.FileMode.Create)
-                            Dim buffer(2047) As Byte
-                            Dim read As Integer = 0
-                            Do
-                                read = responseStream.Read(buffer, 0, buffer.Length)
-                                fs.Write(buffer, 0, read)
-                                Console.Write(".")
-                            Loop Until read = 0
+                Try
+                    Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
+                        Using responseStream As IO.Stream = response.GetResponseStream()
+                            Using fs As New FileStream(lfn & ".tmp", System.IO.FileMode.Create)
+                                Dim buffer(2047) As Byte
+                                Dim read As Integer = 0
+                                Do
+                                    read = responseStream.Read(buffer, 0, buffer.Length)
+                                    fs.Write(buffer, 0, read)
+                                    Console.Write(".")
+                                Loop Until read = 0
+                                responseStream.Close()
+                                fs.Flush()
+                                fs.Close()
+                            End Using
                             responseStream.Close()
-                            fs.Flush()
-                            fs.Close()
                         End Using
-                        responseStream.Close()
                     End Using
-                End Using
-                MessageBox.Show("DradariaRED uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna RED programmet!!")
+                    My.Computer.FileSystem.MoveFile(lfn & ".tmp", lfn, True)
+                    MessageBox.Show("DradariaRED uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna RED programmet!!")
+                Catch ex As Exception
+                    MessageBox.Show("DradariaRED uppdateringen misslyckades! " & ex.Message)
+                End Try
             End If
         Else
             REDB.Visible = False
@@ -187,24 +192,29 @@ Public Class StartF
 
                 reqFTP.UseBinary = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
-                Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
-                    Using responseStream As IO.Stream = response.GetResponseStream()
-                        Using fs As New FileStream(lfn, System.IO.FileMode.Create)
-                            Dim buffer(2047) As Byte
-                            Dim read As Integer = 0
-                            Do
-                                read = responseStream.Read(buffer, 0, buffer.Length)
-                                fs.Write(buffer, 0, read)
-                                Console.Write(".")
-                            Loop Until read = 0
+                Try
+                    Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
+                        Using responseStream As IO.Stream = response.GetResponseStream()
+                            Using fs As New FileStream(lfn & ".tmp", System.IO.FileMode.Create)
+                                Dim buffer(2047) As Byte
+                                Dim read As Integer = 0
+                                Do
+                                    read = responseStream.Read(buffer, 0, buffer.Length)
+                                    fs.Write(buffer, 0, read)
+                                    Console.Write(".")
+                                Loop Until read = 0
+                                responseStream.Close()
+                                fs.Flush()
+                                fs.Close()
+                            End Using
                             responseStream.Close()
-                            fs.Flush()
-                            fs.Close()
                         End Using
-                        responseStream.Close()
                     End Using
-                End Using
-                MessageBox.Show("VMedlemsreg uppdateringen utfört! ")
+                    My.Computer.FileSystem.MoveFile(lfn & ".tmp", lfn, True)
+                    MessageBox.Show("VMedlemsreg uppdateringen utfört! ")
+                Catch ex As Exception
+                    MessageBox.Show("VMedlemsreg uppdateringen misslyckades! " & ex.Message)
+                End Try
             End If
         Else
             MEDLEMSB.Visible = False
@@ -230,24 +240,29 @@ Public Class StartF
 
                 reqFTP.UseBinary = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
-                Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
-                    Using responseStream As IO.Stream = response.GetResponseStream()
-                        Using fs As New FileStream(lfn, System.IO.FileMode.Create)
-                            Dim buffer(2047) As Byte
-                            Dim read As Integer = 0
-                            Do
-                                read = responseStream.Read(buffer, 0, buffer.Length)
-                                fs.Write(buffer, 0, read)
-                                Console.Write(".")
-                            Loop Until read = 0
+                Try
+                    Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
+                        Using responseStream As IO.Stream = response.GetResponseStream()
+                            Using fs As New FileStream(lfn & ".tmp", System.IO.FileMode.Create)
+                                Dim buffer(2047) As Byte
+                                Dim read As Integer = 0
+                                Do
+                                    read = responseStream.Read(buffer, 0, buffer.Length)
+                                    fs.Write(buffer, 0, read)
+                                    Console.Write(".")
+                                Loop Until read = 0
+                                responseStream.Close()
+                                fs.Flush()
+                                fs.Close()
+                            End Using
                             responseStream.Close()
-                            fs.Flush()
-                            fs.Close()
                         End Using
-                        responseStream.Close()
                     End Using
-                End Using
-                MessageBox.Show("VReceptResearch uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna ReceptResearch programmet!!")
+                    My.Computer.FileSystem.MoveFile(lfn & ".tmp", lfn, True)
+                    MessageBox.Show("VReceptResearch uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna ReceptResearch programmet!!")
+                Catch ex As Exception
+                    MessageBox.Show("VReceptResearch uppdateringen misslyckades! " & ex.Message)
+                End Try
             End If
         Else
             VReceptResearchB.Visible = False
@@ -274,24 +289,29 @@ Public Class StartF
 
                 reqFTP.UseBinary = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
-                Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
-                    Using responseStream As IO.Stream = response.GetResponseStream()
-                        Using fs As New FileStream(lfn, System.IO.FileMode.Create)
-                            Dim buffer(2047) As Byte
-                            Dim read As Integer = 0
-                            Do
-                                read = responseStream.Read(buffer, 0, buffer.Length)
-                                fs.Write(buffer, 0, read)
-                                Console.Write(".")
-                            Loop Until read = 0
+                Try
+                    Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
+                        Using responseStream As IO.Stream = response.GetResponseStream()
+                            Using fs As New FileStream(lfn & ".tmp", System.IO.FileMode.Create)
+                                Dim buffer(2047) As Byte
+                                Dim read As Integer = 0
+                                Do
+                                    read = responseStream.Read(buffer, 0, buffer.Length)
+                                    fs.Write(buffer, 0, read)
+                                    Console.Write(".")
+                                Loop Until read = 0
+                                responseStream.Close()
+                                fs.Flush()
+                                fs.Close()
+                            End Using
                             responseStream.Close()
-                            fs.Flush()
-                            fs.Close()
                         End Using
-                        responseStream.Close()
                     End Using
-                End Using
-                MessageBox.Show("DradariaOLF uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna OLF programmet!!")
+                    My.Computer.FileSystem.MoveFile(lfn & ".tmp", lfn, True)
+                    MessageBox.Show("DradariaOLF uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna OLF programmet!!")
+                Catch ex As Exception
+                    MessageBox.Show("DradariaOLF uppdateringen misslyckades! " & ex.Message)
+                End Try
             End If
         Else
             OLFB.Visible = False
@@ -316,24 +336,29 @@ Public Class StartF
 
                 reqFTP.UseBinary = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
-                Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
-                    Using responseStream As IO.Stream = response.GetResponseStream()
-                        Using fs As New FileStream(lfn, System.IO.FileMode.Create)
-                            Dim buffer(2047) As Byte
-                            Dim read As Integer = 0
-                            Do
-                                read = responseStream.Read(buffer, 0, buffer.Length)
-                                fs.Write(buffer, 0, read)
-                                Console.Write(".")
-                            Loop Until read = 0
+                Try
+                    Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
+                        Using responseStream As IO.Stream = response.GetResponseStream()
+                            Using fs As New FileStream(lfn & ".tmp", System.IO.FileMode.Create)
+                                Dim buffer(2047) As Byte
+                                Dim read As Integer = 0
+                                Do
+                                    read = responseStream.Read(buffer, 0, buffer.Length)
+                                    fs.Write(buffer, 0, read)
+                                    Console.Write(".")
+                                Loop Until read = 0
+                                responseStream.Close()
+                                fs.Flush()
+                                fs.Close()
+                            End Using
                             responseStream.Close()
-                            fs.Flush()
-                            fs.Close()
                         End Using
-                        responseStream.Close()
                     End Using
-                End Using
-                MessageBox.Show("DradariaLONnet uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna LON programet!!")
+                    My.Computer.FileSystem.MoveFile(lfn & ".tmp", lfn, True)
+                    MessageBox.Show("DradariaLONnet uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna LON programet!!")
+                Catch ex As Exception
+                    MessageBox.Show("DradariaLONnet uppdateringen misslyckades! " & ex.Message)
+                End Try
             End If
         Else
             LonB.Visible = False
@@ -360,24 +385,29 @@ Public Class StartF
 
                 reqFTP.UseBinary = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
-                Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
-                    Using responseStream As IO.Stream = response.GetResponseStream()
-                        Using fs As New FileStream(lfn, System.IO.FileMode.Create)
-                            Dim buffer(2047) As Byte
-                            Dim read As Integer = 0
-                            Do
-                                read = responseStream.Read(buffer, 0, buffer.Length)
-                                fs.Write(buffer, 0, read)
-                                Console.Write(".")
-                            Loop Until read = 0
+                Try
+                    Using response As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
+                        Using responseStream As IO.Stream = response.GetResponseStream()
+                            Using fs As New FileStream(lfn & ".tmp", System.IO.FileMode.Create)
+                                Dim buffer(2047) As Byte
+                                Dim read As Integer = 0
+                                Do
+                                    read = responseStream.Read(buffer, 0, buffer.Length)
+                                    fs.Write(buffer, 0, read)
+                                    Console.Write(".")
+                                Loop Until read = 0
+                                responseStream.Close()
+                                fs.Flush()
+                                fs.Close()
+                            End Using
                             responseStream.Close()
-                            fs.Flush()
-                            fs.Close()
                         End Using
-                        responseStream.Close()
                     End Using
-                End Using
-                MessageBox.Show(" DradariaRECEPTnet uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna RECEPT programmet!!")
+                    My.Computer.FileSystem.MoveFile(lfn & ".tmp", lfn, True)
+                    MessageBox.Show(" DradariaRECEPTnet uppdateringen utfört! OBS: För att verifiera uppdatering ska man öppna RECEPT programmet!!")
+                Catch ex As Exception
+                    MessageBox.Show("DradariaRECEPTnet uppdateringen misslyckades! " & ex.Message)
+                End Try
             End If
         Else
             RECEPTB.Visible = False
@@ -447,7 +477,10 @@ Public Class StartF
         End While
         reader.Close()
         conn.Close()
+        Exit Function
 slut:
+        hamptaversion = ""
+        If conn IsNot Nothing Then conn.Close()
     End Function
     Sub laslokal()
         Try

@@ -10,6 +10,7 @@ Public Class StartFTests
 
     Private ReadOnly sokvag As String = AppDomain.CurrentDomain.BaseDirectory
     Private ReadOnly programs As String() = {"OLFB", "REDB", "LonB", "RECEPTB", "VReceptResearchB", "MEDLEMSB"}
+    Private ReadOnly served As String = Path.Combine(sokvag, "..", "..", "..", "..", "stubs", "ftp", "downloads", "DradariaOLFnet.exe")
     Private messages As Integer
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -80,10 +81,24 @@ Public Class StartFTests
     <Fact>
     Sub OpeningDownloadsAnOutdatedProgramAndLeavesACurrentOne()
         Open({"OLF", "LON"}, "20170101").Close()
-        Dim served = Path.Combine(sokvag, "..", "..", "..", "..", "stubs", "ftp", "downloads", "DradariaOLFnet.exe")
         Assert.Equal(File.ReadAllBytes(served), File.ReadAllBytes(sokvag & "\DradariaOLFnet.exe"))
         Assert.Equal(1, messages)
         Assert.False(File.Exists(sokvag & "\DradariaLONnet.exe"))
+    End Sub
+
+    <Fact>
+    Sub FailedDownloadKeepsTheProgramAndOpensTheMenu()
+        File.WriteAllText(sokvag & "\DradariaOLFnet.exe", "old build")
+        File.Move(served, served & ".away")
+        Try
+            Dim form = Open({"OLF", "LON"}, "20170101")
+            Assert.True(form.Controls("LonB").Visible)
+            form.Close()
+        Finally
+            File.Move(served & ".away", served)
+        End Try
+        Assert.Equal("old build", File.ReadAllText(sokvag & "\DradariaOLFnet.exe"))
+        Assert.Equal(1, messages)
     End Sub
 
     <Fact>
