@@ -489,7 +489,6 @@ slut:
             Dim line As String
             Do
                 line = theReader.ReadLine
-                Dim dummy As String
                 dummy = parserad(line)
             Loop Until line Is Nothing
             theReader.Close()
