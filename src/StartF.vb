@@ -499,8 +499,6 @@ slut:
     End Sub
 
     Public Function parserad(ByVal rad As String)
-        Dim isBorr As Object
-        isBorr = "JA"
         If Microsoft.VisualBasic.Left(rad, 3) = "OLF" Then
             OLFFinns = "Ja"
         End If
@@ -519,7 +517,7 @@ slut:
         If Microsoft.VisualBasic.Left(rad, 3) = "RRE" Then
             RREFinns = "Ja"
         End If
-        Return isBorr
+        Return "JA"
 
     End Function
 
